@@ -10,7 +10,7 @@ Imports System.Windows.Forms
 ''' <summary>
 ''' This class is an implementation of the 'IComparer' interface.
 ''' </summary>
-Class ListViewItemComparer
+Public Class ListViewItemComparer
     Implements IComparer
     Private col As Integer, order As SortOrder, colIsDate As Integer
     Public Sub New()
