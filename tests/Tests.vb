@@ -1,9 +1,9 @@
 Public Class Tests
-    ' Sorts rows of (name, date) through a ListView whose handle exists and returns the names in order.
-    Private Shared Function Sorted(sorter As ListViewItemComparer, ParamArray rows As String()()) As String
+    ' Sorts Rows (name, date) through a ListView whose handle exists and returns the names in order.
+    Private Shared Function Sorted(sorter As ListViewItemComparer) As String
         Using view As New ListView()
             view.CreateControl()
-            For Each row As String() In rows
+            For Each row As String() In Rows
                 view.Items.Add(New ListViewItem(row))
             Next
             view.ListViewItemSorter = sorter
@@ -22,22 +22,22 @@ Public Class Tests
 
     <Fact>
     Public Sub SortsByTextColumn()
-        Assert.Equal("a,b,c", Sorted(New ListViewItemComparer(0, SortOrder.Ascending, False), Rows))
-        Assert.Equal("c,b,a", Sorted(New ListViewItemComparer(0, SortOrder.Descending, False), Rows))
-        Assert.Equal("c,b,a", Sorted(New ListViewItemComparer(), Rows))
+        Assert.Equal("a,b,c", Sorted(New ListViewItemComparer(0, SortOrder.Ascending, False)))
+        Assert.Equal("c,b,a", Sorted(New ListViewItemComparer(0, SortOrder.Descending, False)))
+        Assert.Equal("c,b,a", Sorted(New ListViewItemComparer()))
     End Sub
 
     <Fact>
     Public Sub SortsByDateColumn()
-        Assert.Equal("c,b,a", Sorted(New ListViewItemComparer(1, SortOrder.Ascending, True), Rows))
-        Assert.Equal("a,b,c", Sorted(New ListViewItemComparer(1, SortOrder.Descending, True), Rows))
+        Assert.Equal("c,b,a", Sorted(New ListViewItemComparer(1, SortOrder.Ascending, True)))
+        Assert.Equal("a,b,c", Sorted(New ListViewItemComparer(1, SortOrder.Descending, True)))
     End Sub
 
     <Fact>
     Public Sub DontCompareLocksSortingOut()
         dontCompare = True
         Try
-            Assert.Equal("b,a,c", Sorted(New ListViewItemComparer(0, SortOrder.Ascending, False), Rows))
+            Assert.Equal("b,a,c", Sorted(New ListViewItemComparer(0, SortOrder.Ascending, False)))
         Finally
             dontCompare = False
         End Try
