@@ -3,7 +3,6 @@ Option Compare Text
 Option Strict On
 Option Explicit On
 Option Infer Off
-Imports System.Security.Cryptography
 #End Region
 ''' <summary>
 ''' Computes the CRC value of a byte array when needed for side-by-side comparisons and matches.
