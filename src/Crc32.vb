@@ -41,9 +41,9 @@ Public Class Crc32
     Public Shared Function ComputeChecksum(ByVal bytes() As Byte) As UInteger
         ' Starting at all ones with a final inversion makes an empty array return 0.
         Dim crc As UInteger = UInteger.MaxValue
-        For i As Integer = 0 To CInt(bytes.Length) - 1
+        For i As Integer = 0 To bytes.Length - 1
             ' Masking keeps CByte in 0 to 255.
-            Dim index As Byte = CByte(((crc) And &HFFUI) Xor bytes(i))
+            Dim index As Byte = CByte((crc And &HFFUI) Xor bytes(i))
             crc = ((crc >> 8) Xor table(index))
         Next
         Return Not crc
